@@ -445,6 +445,8 @@ ErrHandler:
 
         Try
 
+            If Not MyString.StartsWith("{\rtf") Then Throw New ArgumentException("File format is not valid.")
+
             RichTextBox1.Rtf = MyString
 
         Catch ex As Exception
@@ -547,7 +549,6 @@ ErrHandler:
         RichTextBox1.SelectionLength = Len(RichTextBox1.Text)
         RichTextBox1.SelectionIndent = 12
         RichTextBox1.SelectionHangingIndent = -6
-        RichTextBox1.SelectionFont = New Font("Palatino", 10)
         RichTextBox1.SelectionLength = 0
 
         RichTextBox1.Visible = True
@@ -957,7 +958,7 @@ ErrHandler:
 
         End If
 
-        If CurrentFilename Is Nothing Then
+        If CurrentFilename = "" Then
 
             ChangePasswordToolStripMenuItem.Enabled = False
 
@@ -1095,7 +1096,7 @@ ErrHandler:
 
             Else
 
-                RichTextBox1.SelectionStart = CurrentPos
+                RichTextBox1.Select(CurrentPos, SearchString.Length)
                 RichTextBox1.ScrollToCaret()
 
             End If
@@ -1123,11 +1124,11 @@ ErrHandler:
 
             If Sensitive Then
 
-                CurrentPos = RichTextBox1.Find(SearchString, CurrentPos - 1, RichTextBoxFinds.MatchCase)
+                CurrentPos = RichTextBox1.Find(SearchString, 0, CurrentPos, RichTextBoxFinds.MatchCase Or RichTextBoxFinds.Reverse)
 
             Else
 
-                CurrentPos = RichTextBox1.Find(SearchString, CurrentPos - 1, RichTextBoxFinds.None)
+                CurrentPos = RichTextBox1.Find(SearchString, 0, CurrentPos, RichTextBoxFinds.Reverse)
 
             End If
 
@@ -1137,7 +1138,7 @@ ErrHandler:
 
             Else
 
-                RichTextBox1.SelectionStart = CurrentPos
+                RichTextBox1.Select(CurrentPos, SearchString.Length)
 
             End If
 
@@ -1150,6 +1151,12 @@ ErrHandler:
     Private Sub FindNextToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindNextToolStripMenuItem.Click
 
         fFind_DoFind(CurrentSearchString, CurrentSensitive)
+
+    End Sub
+
+    Private Sub FindPreviousToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindPreviousToolStripMenuItem.Click
+
+        fFind_DoPrevious(CurrentSearchString, CurrentSensitive)
 
     End Sub
 

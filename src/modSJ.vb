@@ -1,4 +1,4 @@
-Imports Spacejock
+Imports Lorbeto
 Module modSJ
 
     ''' <summary>
