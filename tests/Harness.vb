@@ -1,6 +1,5 @@
 Imports System.Collections.ObjectModel
 Imports System.Reflection
-Imports System.Runtime.InteropServices
 Imports System.Threading
 Imports System.Diagnostics
 Imports yEdit2
