@@ -23,6 +23,7 @@ Public Class frmMain
     Private LastAutoBackupContent As String = ""
     Private LastActionTimer As Date
     Private SecureMode As Boolean
+    Private SkipUndoPoint As Boolean
     Private CurrentPassword As String = ""
     Private CurrentPos As Integer
     Private CurrentSensitive As Boolean
@@ -51,8 +52,8 @@ Public Class frmMain
         Select Case e.KeyCode
             Case Keys.Delete, Keys.Insert
                 StoreUndoPoint(True)
-            Case Keys.ControlKey & Keys.X
-                StoreUndoPoint(True)
+            Case Keys.X
+                If e.Control Then StoreUndoPoint(True)
             Case Keys.Back
                 StoreUndoPoint(True)
             Case Keys.Enter
@@ -240,6 +241,7 @@ ErrHandler:
 
         LastActionTimer = Now
         Dirty = True
+        SkipUndoPoint = False
 
     End Sub
 
@@ -273,7 +275,7 @@ ErrHandler:
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        If Now.Subtract(LastActionTimer).Seconds < 2 Then Exit Sub
+        If Now.Subtract(LastActionTimer).TotalSeconds < 2 Then Exit Sub
 
         StopWCTimer()
 
@@ -393,6 +395,8 @@ ErrHandler:
     Private Sub ClearData()
 
         CurrentPassword = ""
+
+        SecureMode = False
 
         LastActionTimer = Date.FromOADate(0)
 
@@ -631,7 +635,7 @@ ErrHandler:
 
         CheckUndoMenus()
 
-        Dirty = False
+        SkipUndoPoint = True
 
         cDelay.DoEvents()
 
@@ -679,7 +683,7 @@ ErrHandler:
 
         CheckUndoMenus()
 
-        Dirty = False
+        SkipUndoPoint = True
 
         cDelay.DoEvents()
 
@@ -735,7 +739,7 @@ ErrHandler:
 
                     cFile.MkMissingDir(BackupPath)
 
-                    Dim OutputFilename As String = Path.Combine(BackupPath, "AutoBackup-" & Format(Now, "yyyy-MM-dd hh-mm-ss") & ".txt")
+                    Dim OutputFilename As String = Path.Combine(BackupPath, "AutoBackup-" & Format(Now, "yyyy-MM-dd HH-mm-ss") & ".txt")
 
                     cFile.WriteTextFile(OutputFilename, RichTextBox1.Text)
 
@@ -873,7 +877,11 @@ ErrHandler:
 
     Private Sub OpenAutobackupsFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenAutobackupsFolderToolStripMenuItem.Click
 
-        cFile.RunFile(DATAPATH)
+        Dim BackupPath As String = Path.Combine(DATAPATH, "Autobackups")
+
+        cFile.MkMissingDir(BackupPath)
+
+        cFile.RunFile(BackupPath)
 
     End Sub
 
@@ -881,7 +889,7 @@ ErrHandler:
 
         On Error GoTo ErrHandler
 
-        If (Dirty) Or (Force = True) Then
+        If (Dirty And Not SkipUndoPoint) Or (Force = True) Then
 
             If UndoLevels.Count = 0 Then
 

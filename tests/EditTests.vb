@@ -39,7 +39,7 @@ Public Class EditTests
     End Sub
 
     <Fact>
-    Public Sub UndoRedo_StepBetweenTheTextsAndAreEnabledOnlyWhenTheyCan()
+    Public Sub UndoRedo_StepBetweenTheTextsAreEnabledOnlyWhenTheyCanAndLeaveTheChangeUnsaved()
         RunMain(Sub(Main)
                     Main.RichTextBox1.Text = "first"
                     Assert.True(Pump(15, Function() Main.tsl2.Text = "Count: 1"))
@@ -48,7 +48,13 @@ Public Class EditTests
                     Main.UndoToolStripMenuItem.PerformClick()
                     Assert.Equal("first", Main.RichTextBox1.Text)
                     Assert.Equal({False, True}, {Main.UndoToolStripMenuItem.Enabled, Main.RedoToolStripMenuItem.Enabled})
+                    Answer(Press("Cancel"))
+                    Main.CloseToolStripMenuItem.PerformClick()
+                    Assert.Equal("first", Main.RichTextBox1.Text)
                     Main.RedoToolStripMenuItem.PerformClick()
+                    Assert.Equal("first second", Main.RichTextBox1.Text)
+                    Answer(Press("Cancel"))
+                    Main.CloseToolStripMenuItem.PerformClick()
                     Assert.Equal("first second", Main.RichTextBox1.Text)
                     Assert.Equal({True, False}, {Main.UndoToolStripMenuItem.Enabled, Main.RedoToolStripMenuItem.Enabled})
                 End Sub)

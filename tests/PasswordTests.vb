@@ -30,14 +30,20 @@ Public Class PasswordTests
     End Sub
 
     <Fact>
-    Public Sub OpenYedit2_AsksThePassword_CancelLeavesItClosed_NoAutobackup()
+    Public Sub OpenYedit2_AsksThePassword_CancelLeavesItClosed_NoAutobackup_ClosingEndsTheProtection()
         Dim Secret As String = Path.Combine(NewFolder(), "diary.yedit2")
         RunMain(Sub(Main) File.WriteAllText(Secret, "*PWD*" & Main.CryptString("Dear diary", "key")))
         RunMain(Sub(Main)
                     Assert.Equal("Dear diary", Main.RichTextBox1.Text)
                     Main.RichTextBox1.AppendText(", today")
                     Assert.False(Pump(8, Function() Directory.Exists(Path.Combine(DATAPATH, "Autobackups"))))
+                    Answer(Press("No"))
+                    Main.CloseToolStripMenuItem.PerformClick()
+                    Main.RichTextBox1.Text = "A new page"
+                    Answer(Choose(Path.Combine(Path.GetDirectoryName(Secret), "page"), "Save"))
+                    Main.SaveAsToolStripMenuItem.PerformClick()
                 End Sub, Ini:="Seconds=1", Args:={Secret}, Answers:={Enter("OK", "key")})
+        Assert.StartsWith("{\rtf", File.ReadAllText(Path.Combine(Path.GetDirectoryName(Secret), "page.rtf")))
         RunMain(Sub(Main) Assert.Equal("", Main.RichTextBox1.Text), Args:={Secret}, Answers:={Press("Cancel")})
     End Sub
 

@@ -82,7 +82,7 @@ Public Class StartTests
     <Fact>
     Public Sub AutobackupsFolderLogAndWebLinks_ReachTheOpener()
         RunMain(Sub(Main)
-                    Assert.Contains(DATAPATH, Opened(Sub() Main.OpenAutobackupsFolderToolStripMenuItem.PerformClick()))
+                    Assert.Contains(Path.Combine(DATAPATH, "Autobackups"), Opened(Sub() Main.OpenAutobackupsFolderToolStripMenuItem.PerformClick()))
                     Assert.Contains(Path.Combine(DATAPATH, "log.txt"), Opened(Sub() Main.tsmViewLogFile.PerformClick()))
                     Dim Log As String = File.ReadAllText(Path.Combine(DATAPATH, "log.txt"))
                     Assert.Contains("Current settings file: " & SETTINGS_FILE, Log)
