@@ -78,8 +78,8 @@ Public Class frmMain
 
         cLog.AddAction("Current settings file: " & SETTINGS_FILE, "", "")
 
-        mvarWordTarget = cSettings.sGet("Words", 500)
-        SaveEvery = cSettings.sGet("Seconds", 300)
+        mvarWordTarget = cSettings.sGet("Words", DefaultWords)
+        SaveEvery = cSettings.sGet("Seconds", DefaultSeconds)
         MostRecentPath = cSettings.sGet("RecentPath", DATAPATH)
 
         mvarTotalWordCount = 0

@@ -10,15 +10,15 @@ Public Class frmSettings
     End Sub
 
     Private Sub frmSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        txtSeconds.Text = Format(cSettings.sGet("Seconds", 300))
-        txtWords.Text = Format(cSettings.sGet("Words", 500))
+        txtSeconds.Text = Format(cSettings.sGet("Seconds", DefaultSeconds))
+        txtWords.Text = Format(cSettings.sGet("Words", DefaultWords))
 
         MakeSaneValues()
     End Sub
 
     Private Sub MakeSaneValues()
         ' Val reads only leading digits, and non-numeric text gives 0, so "abc" becomes 60.
-        If Val(txtSeconds.Text) < 60 Then txtSeconds.Text = Format(MinSeconds)
+        If Val(txtSeconds.Text) < MinSeconds Then txtSeconds.Text = Format(MinSeconds)
         If Val(txtWords.Text) <= 0 Then txtWords.Text = Format(DefaultWords)
     End Sub
 End Class
