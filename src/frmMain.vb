@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Text
-Imports Lorbeto.modSJ
 Imports Lorbeto
 
 Public Class frmMain
