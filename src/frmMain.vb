@@ -806,11 +806,11 @@ ErrHandler:
 
         StopWCTimer()
 
-        Dim NewJumpValue As Long = Val(InputBox("How many words do you want to write?"))
+        Dim NewWordTarget As Long = Val(InputBox("How many words do you want to write?"))
 
-        If NewJumpValue > 0 Then
+        If NewWordTarget > 0 Then
 
-            mvarWordTarget = NewJumpValue
+            mvarWordTarget = NewWordTarget
 
         End If
 
