@@ -5,7 +5,7 @@ Public Class frmSettings
         MakeSaneValues()
         cSettings.sSet("Seconds", Val(txtSeconds.Text))
         cSettings.sSet("Words", Val(txtWords.Text))
-        Me.Hide()
+        Me.Close()
         cDelay.DoEvents()
     End Sub
 

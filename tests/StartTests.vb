@@ -59,6 +59,7 @@ Public Class StartTests
         RunMain(Sub(Main)
                     Answer(Enter("OK", "30", "900"))
                     Main.SettingsToolStripMenuItem.PerformClick()
+                    Assert.True(Main.Enabled)
                     cSettings.SaveSettings(SETTINGS_FILE)
                     Dim Ini As String = File.ReadAllText(SETTINGS_FILE)
                     Assert.Contains("Seconds=60", Ini)
